@@ -266,7 +266,7 @@ Public Class XMLParser
     ''' <param name="DefaultValue">Default value to be returned if key not found</param>
     ''' <returns>Integer value of key setting</returns>
     ''' <remarks></remarks>
-    Public Function GetSettingInt(ByVal SectionName As String, ByVal KeyName As String, ByVal DefaultValue As Integer) As Integer
+    Public Function GetSettingInt(ByVal SectionName As String, ByVal KeyName As String, Optional ByVal DefaultValue As Integer = 0) As Integer
         Dim return_value As Integer
 
         ' -- Try to get key string setting
@@ -301,7 +301,7 @@ Public Class XMLParser
     ''' <param name="DefaultValue">Default value to be returned if key not found</param>
     ''' <returns>String value of key setting</returns>
     ''' <remarks></remarks>
-    Public Function GetSettingStr(ByVal SectionName As String, ByVal KeyName As String, ByVal DefaultValue As String) As String
+    Public Function GetSettingStr(ByVal SectionName As String, ByVal KeyName As String, Optional ByVal DefaultValue As String = Nothing) As String
         Dim return_value As String
 
         ' -- Try to get key string setting
