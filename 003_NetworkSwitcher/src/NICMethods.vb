@@ -100,6 +100,17 @@ Module NICMethods
             Dim invokeMethod As Shell32.FolderItemVerb = Nothing
             Dim nicItem As Shell32.FolderItem2 = GetNicFolderItem(nicName)
             Dim isDisabled As Boolean
+            ' An adapter offers the disable verb while it is enabled and the enable verb while it
+            ' is disabled. isDisabled tells that the disable verb is offered; invokeMethod is the
+            ' verb offered, which the branches below invoke when it is the one asked for.
+            For Each verb As Shell32.FolderItemVerb In nicItem.Verbs
+                If verb.Name = Settings.DisableVerb Then
+                    isDisabled = True
+                    invokeMethod = verb
+                ElseIf verb.Name = Settings.EnableVerb Then
+                    invokeMethod = verb
+                End If
+            Next
             If isDisabled Then
                 If nicMode = ToggleMode.Disable Then
                     invokeMethod.DoIt()
