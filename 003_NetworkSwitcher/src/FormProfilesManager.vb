@@ -4,8 +4,8 @@ Imports XmlReaderWriter
 
 Public Class FormProfilesManager
     ''' <summary>
-    ''' Set only by the tray Exit item, so FormClosing lets that close through instead of hiding the
-    ''' form.
+    ''' Set by the tray Exit item and by a close that ends the program, so FormClosing lets that close
+    ''' through instead of hiding the form (Mono's Application.Exit raises FormClosing again).
     ''' </summary>
     Dim exitFromTray As Boolean
     ''' <summary>
@@ -198,6 +198,7 @@ Public Class FormProfilesManager
             If exitFromTray <> True Then
                 If Settings.ExitOnClosing = True Then
                     notifyIcon.Visible = False
+                    exitFromTray = True
                     Application.Exit()
                 Else
                     e.Cancel = True

@@ -222,7 +222,7 @@ Partial Module ModuleMain
     ''' <summary>
     ''' Loads program settings from XML file.
     ''' </summary>
-	Private Sub LoadSettings()
+	Friend Sub LoadSettings()
 
         'Initialize XML - settings
         XML = New XMLParser(Application.StartupPath, "settings", "Settings")
@@ -682,6 +682,26 @@ Partial Module ModuleMain
         Next profileIndex
 
     End Sub 'ApplyProfile
+
+	''' <summary>
+	''' Fills the profiles combobox from listProfiles, in its order, and selects profile when one is
+	''' given. Rebuilds the tray menu's profile items between mnuSeparator1 and mnuSeparator2; a
+	''' click on one applies the profile named by its text.
+	''' </summary>
+	''' <param name="profile">Profile to be selected, or Nothing.</param>
+	Friend Sub RefreshProfiles(ByVal profile As String)
+		frmMain.cbxProfiles.Items.Clear()
+		frmMain.cbxProfiles.Items.AddRange(listProfiles.ToArray())
+		If (profile IsNot Nothing) Then frmMain.cbxProfiles.SelectedItem = profile
+
+		Dim menuItems As ToolStripItemCollection = frmMain.notifyMenu.Items
+		While (menuItems.IndexOf(frmMain.mnuSeparator1) + 1 < menuItems.IndexOf(frmMain.mnuSeparator2))
+			menuItems.RemoveAt(menuItems.IndexOf(frmMain.mnuSeparator1) + 1)
+		End While
+		For Each value As String In listProfiles
+			menuItems.Insert(menuItems.IndexOf(frmMain.mnuSeparator2), New ToolStripMenuItem(value, Nothing, AddressOf frmMain.mnuItem_Click))
+		Next value
+	End Sub 'RefreshProfiles
 
 	''' <summary>
 	''' Set proxy settings to the object property.
