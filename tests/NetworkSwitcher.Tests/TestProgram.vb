@@ -99,7 +99,7 @@ End Module
 
 ''' <summary>
 ''' Works the program's windows from timers while code that shows them runs, as a user would: each
-''' step waits until a window of its type is visible. Message boxes are answered with Answer and
+''' step waits until a window of its type is the topmost. Message boxes are answered with Answer and
 ''' their texts kept in Messages. A timer does not tick again while its own Tick runs, so each tick
 ''' starts the next timer before it acts, and modal dialogs that a step opens are worked too.
 ''' </summary>
@@ -112,7 +112,7 @@ Friend Class Script
     Friend Answer As DialogResult = DialogResult.OK
 
     ''' <summary>
-    ''' A step on the visible window of type T.
+    ''' A step on the topmost window, once it is of type T.
     ''' </summary>
     Friend Function [On](Of T As Form)(ByVal act As Action(Of T)) As Script
         steps.Enqueue(Tuple.Create(GetType(T), New Action(Of Form)(Sub(f) act(CType(f, T)))))
@@ -120,7 +120,7 @@ Friend Class Script
     End Function
 
     ''' <summary>
-    ''' A step on the program's window, shown or hidden.
+    ''' A step on the program's window, shown or hidden, once no dialog is open.
     ''' </summary>
     Friend Function OnManager(ByVal act As Action(Of FormProfilesManager)) As Script
         steps.Enqueue(Tuple.Create(Of Type, Action(Of Form))(Nothing, Sub(f) act(Manager())))
@@ -137,12 +137,17 @@ Friend Class Script
             box.DialogResult = Answer
         Next
         If ticks > 400 AndAlso failure Is Nothing Then Fail(New TimeoutException(steps.Count & " steps not done"))
-        If steps.Count = 0 Then Return
-        Dim form As Form = Nothing
-        If steps.Peek.Item1 IsNot Nothing Then
-            form = open.LastOrDefault(Function(f) f.Visible AndAlso steps.Peek.Item1.IsInstanceOfType(f))
-            If form Is Nothing Then Return
+        ' A step acts on the topmost window only; one on the program's window waits until no
+        ' dialog is open over it.
+        Dim topmost As Form = open.LastOrDefault(Function(f) f.Visible)
+        If steps.Count = 0 OrElse (topmost IsNot Nothing AndAlso topmost.GetType.Name = "MessageBoxForm") Then Return
+        Dim wanted As Type = steps.Peek.Item1
+        If wanted Is Nothing Then
+            If open.Any(Function(f) f.Visible AndAlso TypeOf f IsNot FormProfilesManager) Then Return
+        ElseIf Not wanted.IsInstanceOfType(topmost) Then
+            Return
         End If
+        Dim form As Form = topmost
         Try
             steps.Dequeue().Item2.Invoke(form)
         Catch ex As Exception

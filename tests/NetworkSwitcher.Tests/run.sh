@@ -8,7 +8,7 @@ cd bin/Debug/net48
 export HOME MONO_REGISTRY_PATH MONO_IOMAP=all
 HOME=$(mktemp -d); MONO_REGISTRY_PATH=$(mktemp -d)
 set +e
-xvfb-run -a mono xunit.console.exe NetworkSwitcher.Tests.dll -parallel none -noappdomain | tee "$HOME/out.txt"
+timeout 1200 xvfb-run -a mono xunit.console.exe NetworkSwitcher.Tests.dll -parallel none -noappdomain | tee "$HOME/out.txt"
 code=${PIPESTATUS[0]}
 set -e
 # The closing line in the plain form: N passed, N failed.
