@@ -594,6 +594,9 @@ Partial Module ModuleMain
         Else
             frmMain.picEnabledN1.Image = My.Resources.Label_UNCONFIGURED
         End If
+        ' The DHCP mark lies over the IP address; on Mono it hides the address even without an
+        ' image, so it is shown only with DHCP.
+        frmMain.picDHCPN1.Visible = NIC1.DHCP
         ' With DHCP the stored static values are not shown, so stale addresses from the profile
         ' are hidden.
         If (NIC1.DHCP) Then
@@ -621,6 +624,7 @@ Partial Module ModuleMain
         Else
             frmMain.picEnabledN2.Image = My.Resources.Label_UNCONFIGURED
         End If
+        frmMain.picDHCPN2.Visible = NIC2.DHCP
         If (NIC2.DHCP) Then
             frmMain.picDHCPN2.Image = My.Resources.Label_DHCP
             frmMain.elblIPN2.Text = Nothing

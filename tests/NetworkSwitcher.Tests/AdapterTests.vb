@@ -17,6 +17,7 @@ Public Class AdapterTests
                 Assert.Equal("192 . 168 . 50 . 1", window.elblGatewayN1.Text)
                 Assert.Equal("192 . 168 . 50 . 2", window.elblDNS1N1.Text)
                 Assert.Null(window.picDHCPN1.Image)
+                Assert.False(window.picDHCPN1.Visible)
             End Sub).RunMain()
     End Sub
 
@@ -34,6 +35,7 @@ Public Class AdapterTests
                 Assert.Equal("", Adapter(Lan, "IPAddress"))
                 Assert.Equal("", window.elblIPN1.Text)
                 Assert.NotNull(window.picDHCPN1.Image)
+                Assert.True(window.picDHCPN1.Visible)
             End Sub).RunMain()
     End Sub
 
