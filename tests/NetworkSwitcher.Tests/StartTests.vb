@@ -20,6 +20,19 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub StartHiddenShowsNoWindowButFillsIt()
+        Reset()
+        SaveKeys("settings", "Global", "StartHidden", "True")
+        SaveProfile("Home", True)
+        Dim script As New Script
+        script.OnManager(
+            Sub(window)
+                Assert.False(window.Visible)
+                Assert.Equal({"Home"}, window.cbxProfiles.Items.Cast(Of String))
+            End Sub).RunMain()
+    End Sub
+
+    <Fact>
     Public Sub ClosingTheWindowHidesItOrEndsTheProgramWhenExitOnClosingIsSet()
         Reset()
         Dim hides As New Script
