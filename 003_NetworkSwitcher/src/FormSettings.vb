@@ -47,11 +47,7 @@ Public Class FormSettings
 
         SetProxySettingsToInterface()
 
-        'Find the network connections folder and its adapters again, as Main does
-        If (Settings.NicFolder IsNot Nothing) Then
-            ShellItems.NicFolder = NICMethods.GetNetworkConnectionsFolder(Settings.NicFolder)
-        End If
-        ShellItems.NicItems = NICMethods.GetAllNetworkAdapters()
+        FindNetworkConnections()
 
         Using runKeyItem As RegistryKey = Registry.CurrentUser.CreateSubKey(RunKey)
             If (Settings.WindowsStartup) Then

@@ -189,15 +189,8 @@ Partial Module ModuleMain
             'Load plugins
             LoadPlugins()
 
-            'Add network connections folder path
-            If (Settings.NicFolder IsNot Nothing) Then
-                ' The network connections folder is resolved only when the setting exists.
-                ' Otherwise ShellItems.NicFolder stays Nothing.
-                ShellItems.NicFolder = NICMethods.GetNetworkConnectionsFolder(Settings.NicFolder)
-            End If
-
-            'Add network adapters
-            ShellItems.NicItems = NICMethods.GetAllNetworkAdapters()
+            'Add network connections folder and adapters
+            FindNetworkConnections()
 
             'Assign proxy settings to interface
             SetProxySettingsToInterface()
@@ -245,6 +238,24 @@ Partial Module ModuleMain
         Settings.BypassLocal = Boolean.Parse(XML.GetSettingStr("Proxy", "BypassLocal", False))
 
     End Sub 'LoadSettings
+
+    ''' <summary>
+    ''' Finds the network connections folder named in Settings and its adapters; Main calls it at
+    ''' start, and the Settings dialog again after the folder name may have changed.
+    ''' </summary>
+	Friend Sub FindNetworkConnections()
+
+        'Add network connections folder path
+        If (Settings.NicFolder IsNot Nothing) Then
+            ' The network connections folder is resolved only when the setting exists.
+            ' Otherwise ShellItems.NicFolder stays Nothing.
+            ShellItems.NicFolder = NICMethods.GetNetworkConnectionsFolder(Settings.NicFolder)
+        End If
+
+        'Add network adapters
+        ShellItems.NicItems = NICMethods.GetAllNetworkAdapters()
+
+    End Sub 'FindNetworkConnections
 
     ''' <summary>
     ''' Loads profiles from XML file.
