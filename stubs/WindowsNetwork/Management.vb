@@ -90,9 +90,10 @@ Namespace System.Management
             Dim result As New List(Of ManagementObject)
             Dim byName As Match = Regex.Match(queryString, "^SELECT \* FROM Win32_NetworkAdapter WHERE NetConnectionID = '((?:[^'\\]|\\.)*)'$")
             Dim associators As Match = Regex.Match(queryString, "^ASSOCIATORS OF \{Win32_NetworkAdapter.DeviceID='([^']*)'\} WHERE AssocClass=Win32_NetworkAdapterSetting$")
+            Dim connectionName As String = Regex.Replace(byName.Groups(1).Value, "\\(.)", "$1")
             For Each id As String In SettingIDs()
                 Dim found As New ManagementObject
-                If byName.Success AndAlso CStr(ReadValue(id, "Name")) = Regex.Replace(byName.Groups(1).Value, "\\(.)", "$1") Then
+                If byName.Success AndAlso CStr(ReadValue(id, "Name")) = connectionName Then
                     found("DeviceID") = id
                     found("NetConnectionID") = ReadValue(id, "Name")
                     result.Add(found)
