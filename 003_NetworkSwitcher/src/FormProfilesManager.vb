@@ -131,7 +131,13 @@ Public Class FormProfilesManager
     End Sub
 
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
-        System.Diagnostics.Process.Start("http://docs.example/documentation:network_switcher")
+        Dim url As String = "http://docs.example/documentation:network_switcher"
+        Try
+            System.Diagnostics.Process.Start(url)
+        Catch ex As System.ComponentModel.Win32Exception
+            ' Mono 6.6 and later hand a URL to no program; xdg-open opens it in the desktop's browser.
+            System.Diagnostics.Process.Start("xdg-open", url)
+        End Try
     End Sub
 
     Private Sub notifyIcon_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles notifyIcon.MouseDoubleClick

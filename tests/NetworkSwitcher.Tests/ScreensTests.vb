@@ -1,3 +1,5 @@
+Imports System.IO
+Imports System.Threading
 Imports Microsoft.Win32
 
 Public Class ScreensTests
@@ -169,6 +171,22 @@ Public Class ScreensTests
                 Assert.Equal("192.168.50.10", Adapter(Lan, "IPAddress"))
                 Assert.Equal("192 . 168 . 50 . 10", window.elblIPN1.Text)
             End Sub).RunMain()
+    End Sub
+
+    <Fact>
+    Public Sub HelpHandsTheDocumentationPageToTheBrowser()
+        Reset()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+        Dim browser As String = Path.Combine(folder, "browser.sh")
+        Dim opened As String = Path.Combine(folder, "opened.txt")
+        File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & opened & """" & vbLf)
+        Process.Start("chmod", "+x """ & browser & """").WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", browser)
+        Dim script As New Script
+        script.On(Of FormProfilesManager)(Sub(window) window.mnuHelp.PerformClick()).RunMain()
+        Assert.True(SpinWait.SpinUntil(Function() File.Exists(opened), 5000))
+        Assert.Equal("http://docs.example/documentation:network_switcher", File.ReadAllText(opened).Trim())
     End Sub
 
     <Fact>
