@@ -47,6 +47,11 @@ Public Class XMLParser
     ''' </summary>
     Private Const NOTFOUND As String = "<<nothing>>"
 
+    ''' <summary>
+    ''' Why an existing XML file could not be read, or Nothing
+    ''' </summary>
+    Private m_openError As Exception
+
 #End Region
 
 #Region "Constructor"
@@ -163,8 +168,9 @@ Public Class XMLParser
         End If
 
         ' --
-        ' Save document
+        ' Save document, unless the file could not be read
         '
+        If m_openError IsNot Nothing Then Throw New IO.IOException("Could not read " & XMLFileName & ", so it is not saved over.", m_openError)
         m_xmlDocument.Save(XMLFileName)
 
         ' --
@@ -284,8 +290,8 @@ Public Class XMLParser
                 return_value = CInt(setting)
             Catch
                 ' A value that is present but not a whole number, or out of Integer range, yields
-                ' 0 rather than DefaultValue.
-                return_value = 0
+                ' DefaultValue too.
+                return_value = DefaultValue
             End Try
         End If
 
@@ -417,24 +423,29 @@ Public Class XMLParser
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub _OpenXMLFile()
+        ' -- Try to open XML file
+        Dim xmlReader As XmlTextReader = Nothing
         Try
-            ' -- Try to open XML file
-            Dim xmlReader As XmlTextReader
-
             xmlReader = New XmlTextReader(Me.XMLFileName)
             ' With no resolver, external DTDs and entities referenced by the file are not fetched
             ' while loading.
             xmlReader.XmlResolver = Nothing
             m_xmlDocument = New Xml.XmlDocument
-            ' Any load failure, including a missing file, is swallowed. _SaveSetting then builds a
-            ' root element when the document has none.
+            ' A missing file leaves the document empty. _SaveSetting then builds a root element
+            ' when the document has none.
             m_xmlDocument.Load(xmlReader)
-            ' The reader is closed here so the file is not held open when Save later writes to the
-            ' same path.
-            xmlReader.Close()
-            xmlReader = Nothing
+        Catch ex As IO.FileNotFoundException
+            ' -- It is okay if the XML file does not exist,
+        Catch ex As IO.DirectoryNotFoundException
+            ' -- nor its folder.
         Catch ex As Exception
-            ' -- Silence exceptions. It is okay if the XML file does not exist.
+            ' -- A file that exists but can't be read (corrupt or locked) is kept: saves refuse to
+            ' -- write over it.
+            m_openError = ex
+        Finally
+            ' The reader is closed here, also when Load fails, so the file is not held open when
+            ' Save later writes to the same path.
+            If xmlReader IsNot Nothing Then xmlReader.Close()
         End Try
     End Sub
 
@@ -449,6 +460,9 @@ Public Class XMLParser
         ' -- Initialize empty xml file
         Dim nodeKey As Xml.XmlNode, nodeSection As Xml.XmlNode, nodeAttribute As Xml.XmlAttribute
         Dim nodeRoot As XmlNode
+
+        ' -- A file that could not be read is not written over
+        If m_openError IsNot Nothing Then Throw New IO.IOException("Could not read " & XMLFileName & ", so it is not saved over.", m_openError)
 
         ' -- Root not found?
         If m_xmlDocument.DocumentElement Is Nothing Then
@@ -536,7 +550,8 @@ Public Class XMLParser
             ' -- Save XML file
             m_xmlDocument.Save(XMLFileName)
         Catch ex As Exception
-            ' -- Silence save exception
+            ' -- A failed save goes to the caller, whose setting was not stored
+            Throw
         End Try
 
         ' -- Clean up

@@ -35,7 +35,7 @@ Public Class XMLParserTests
     End Sub
 
     <Fact>
-    Public Sub MissingOrEmptyValuesGiveTheDefaultAndUnparsableIntegersGiveZero()
+    Public Sub MissingEmptyOrUnparsableValuesGiveTheDefault()
         Dim xml As XMLParser = OpenFile()
         xml.SaveSettingStr("Section", "Empty", "")
         xml.SaveSettingStr("Section", "Text", "eighty")
@@ -45,7 +45,18 @@ Public Class XMLParserTests
         Assert.Equal("default", xml.GetSettingStr("Missing", "Key", "default"))
         Assert.Equal(0, xml.GetSettingInt("Section", "Missing"))
         Assert.Equal(5, xml.GetSettingInt("Section", "Empty", 5))
-        Assert.Equal(0, xml.GetSettingInt("Section", "Text", 5))
+        Assert.Equal(5, xml.GetSettingInt("Section", "Text", 5))
+    End Sub
+
+    <Fact>
+    Public Sub AFileThatCannotBeReadIsNotSavedOverAndAFailedSaveThrows()
+        Dim file As String = Path.Combine(folder, "test.xml")
+        IO.File.WriteAllText(file, "<Root><Section Name=""Global"">")
+        Assert.ThrowsAny(Of IOException)(Sub() OpenFile().SaveSettingStr("Global", "Folder", "Network Connections"))
+        Assert.Equal("<Root><Section Name=""Global"">", IO.File.ReadAllText(file))
+
+        Dim missingFolder As New XMLParser(Path.Combine(folder, "missing"), "test", "Root")
+        Assert.ThrowsAny(Of IOException)(Sub() missingFolder.SaveSettingStr("Global", "Folder", "Network Connections"))
     End Sub
 
     <Fact>
