@@ -181,13 +181,12 @@ Public Class FormNewProfile
             XML.SaveSettingStr(profileName, "NIC2DNS1", Nothing)
             XML.SaveSettingStr(profileName, "NIC2DNS2", Nothing)
         End If
-        ' Plugin entries are numbered from 0 without gaps, one per plugin with at least one
-        ' checked method. Methods are joined with ";" in list order, e.g. Start and Stop checked
-        ' give "Start;Stop". Nothing is written when no plugin is checked in the list.
+        ' Plugin entries are numbered from 0 without gaps, one per plugin checked in the list with
+        ' at least one checked method, and PluginsCount is their number, 0 with none. Methods are
+        ' joined with ";" in list order, e.g. Start and Stop checked give "Start;Stop".
         Dim counter As Int32 = 0
         If clbPluginsList.CheckedItems.Count > 0 Then
             Dim Result As String = Nothing
-            XML.SaveSettingInt(profileName, "PluginsCount", clbPluginsList.CheckedItems.Count)
             For Each i As StructAvailablePlugins In Plugins
                 With i
                     For X = 0 To .Checked.Count - 1
@@ -199,16 +198,17 @@ Public Class FormNewProfile
                             End If
                         End If
                     Next
-                    If Result <> Nothing Then
+                    If Result <> Nothing And clbPluginsList.CheckedItems.Contains(.Name) Then
                         XML.SaveSettingStr(profileName, "PluginName(" & counter & ")", .Name)
                         XML.SaveSettingStr(profileName, "PluginMethods(" & counter & ")", Result)
                         counter += 1
-                        ' Cleared so the next plugin's methods start a fresh list.
-                        Result = Nothing
                     End If
+                    ' Cleared so the next plugin's methods start a fresh list.
+                    Result = Nothing
                 End With
             Next
         End If
+        XML.SaveSettingInt(profileName, "PluginsCount", counter)
         ' Only a new profile is added to listProfiles; an edited one already has its entry.
         If newProfile And Not editProfile Then
             listProfiles.Add(profileName)

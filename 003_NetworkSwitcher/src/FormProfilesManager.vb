@@ -166,18 +166,19 @@ Public Class FormProfilesManager
 
         If Not AvailablePlugins Is Nothing Then
             ' Each available plugin is instantiated to compare names, and the loop stops at the
-            ' first match.
+            ' first match; with none, plugin stays Nothing and no details are shown.
             For i As Integer = 0 To AvailablePlugins.Length - 1
                 plugin = CType(PluginServices.CreateInstance(AvailablePlugins(i)), IPlugin)
                 If plugin.PluginName = lstAssignedPlugins.SelectedItem.ToString Then
                     Exit For
                 End If
+                plugin = Nothing
             Next
         End If
 
-        lblPluginAuthor.Text = plugin.PluginAuthor
-        lblPluginVersion.Text = plugin.PluginVersion
-        lblPluginDescription.Text = plugin.PluginDescription
+        lblPluginAuthor.Text = If(plugin Is Nothing, Nothing, plugin.PluginAuthor)
+        lblPluginVersion.Text = If(plugin Is Nothing, Nothing, plugin.PluginVersion)
+        lblPluginDescription.Text = If(plugin Is Nothing, Nothing, plugin.PluginDescription)
     End Sub
 
     Private Sub mnuHeader_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles mnuHeader.Paint
@@ -192,6 +193,8 @@ Public Class FormProfilesManager
         mnuHeader.Width = menuWidth - 1
         e.Graphics.FillRectangle(br, 2, 0, menuWidth - 4, 15)
         e.Graphics.DrawString(Application.ProductName, drawFont, Brushes.White, 2, 0)
+        br.Dispose()
+        drawFont.Dispose()
     End Sub
 
     ''' <summary>

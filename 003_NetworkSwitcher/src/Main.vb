@@ -190,7 +190,7 @@ Partial Module Main
 
         For Each method As Interfaces.PluginDelegate In objMethods
             ' The key is the plugin's simple type name, a dot and the method name. It must match
-            ' the name built in ApplyProfile from ClassName with everything up to the first dot
+            ' the name built in ApplyProfile from ClassName with everything up to the last dot
             ' removed. For example, "Plugins.Ping" with method "Run" gives "Ping.Run".
             ' Dictionary.Add throws ArgumentException on a duplicate key.
             dicMethods.Add(objType.Name & "." & method.Method.Name(), method)
@@ -304,10 +304,12 @@ Partial Module Main
         If connNIC1.Name IsNot Nothing Then
             If connNIC1.Enable = True Then
                 NICMethods.ToggleNic(connNIC1.Name, ToggleMode.Enable)
-                ' This polls once a second with no time limit, so the call blocks its thread until
-                ' the adapter reports active. Addressing is set only after that.
-                While NICMethods.IsNICActive(connNIC1.Name) = False
+                ' This polls once a second for at most 30 seconds, blocking its thread until the
+                ' adapter reports active or the time is up. Addressing is set after that.
+                Dim waited As Integer
+                While NICMethods.IsNICActive(connNIC1.Name) = False And waited < 30
                     System.Threading.Thread.Sleep(1000)
+                    waited += 1
                 End While
                 ' If WMI reports failure, DHCP is switched on through the registry instead.
                 If connNIC1.DHCP = True Then
@@ -329,8 +331,10 @@ Partial Module Main
         If connNIC2.Name IsNot Nothing Then
             If connNIC2.Enable = True Then
                 NICMethods.ToggleNic(connNIC2.Name, ToggleMode.Enable)
-                While NICMethods.IsNICActive(connNIC2.Name) = False
+                Dim waited As Integer
+                While NICMethods.IsNICActive(connNIC2.Name) = False And waited < 30
                     System.Threading.Thread.Sleep(1000)
+                    waited += 1
                 End While
                 If connNIC2.DHCP = True Then
                     Dim success As Boolean = NICMethods.WMIEnableDHCP(connNIC2.Name)
@@ -352,7 +356,7 @@ Partial Module Main
             Dim pluginsCount As Integer = XML.GetSettingInt(profile, "PluginsCount", Nothing)
             Dim pluginName As String, typeName As String, pluginMethods As String
             For Each discovered As PluginServices.AvailablePlugin In AvailablePlugins
-                typeName = discovered.ClassName.Remove(0, discovered.ClassName.IndexOf(".") + 1)
+                typeName = discovered.ClassName.Remove(0, discovered.ClassName.LastIndexOf(".") + 1)
                 ' This instance is used only for its PluginName. The methods that get invoked are
                 ' the delegates stored in dicMethods by LoadPlugins, which are bound to the
                 ' instances created there.
@@ -403,11 +407,13 @@ Partial Module Main
         End If
         If connNIC1.DHCP = True Then
             frmMain.picDHCPN1.Image = My.Resources.Label_DHCP
+            frmMain.elblIPN1.Text = Nothing
             frmMain.elblSubnetN1.Text = Nothing
             frmMain.elblGatewayN1.Text = Nothing
             frmMain.elblDNS1N1.Text = Nothing
             frmMain.elblDNS2N1.Text = Nothing
         Else
+            frmMain.picDHCPN1.Image = Nothing
             frmMain.elblIPN1.Text = connNIC1.IP
             frmMain.elblSubnetN1.Text = connNIC1.Subnet
             frmMain.elblGatewayN1.Text = connNIC1.Gateway
@@ -427,11 +433,13 @@ Partial Module Main
         End If
         If connNIC2.DHCP = True Then
             frmMain.picDHCPN2.Image = My.Resources.Label_DHCP
+            frmMain.elblIPN2.Text = Nothing
             frmMain.elblSubnetN2.Text = Nothing
             frmMain.elblGatewayN2.Text = Nothing
             frmMain.elblDNS1N2.Text = Nothing
             frmMain.elblDNS2N2.Text = Nothing
         Else
+            frmMain.picDHCPN2.Image = Nothing
             frmMain.elblIPN2.Text = connNIC2.IP
             frmMain.elblSubnetN2.Text = connNIC2.Subnet
             frmMain.elblGatewayN2.Text = connNIC2.Gateway

@@ -467,7 +467,7 @@ Partial Module ModuleMain
                     'Try to set NIC settings using WMI method
                     Dim tmpWMI1 As Boolean = NICMethods.WMIEnableDHCP(NIC1.Name)
 
-                    If (tmpWMI1) Then
+                    If (tmpWMI1 = False) Then
                         'Set NIC settings using the registry
                         NICMethods.RegistryEnableDHCP(NIC1.Name)
                     End If
@@ -533,9 +533,9 @@ Partial Module ModuleMain
 			Dim value As PluginServices.AvailablePlugin
 			For Each value In AvailablePlugins
 
-				' This strips everything up to the first dot, so "Plugins.SubPlugin" becomes
+				' This strips everything up to the last dot, so "Plugins.Sub.SubPlugin" becomes
 				' "SubPlugin". The result must equal the Type.Name used for the dicMethods keys.
-				Dim tmpPluginClassname As String = value.ClassName.Remove(0, value.ClassName.IndexOf(".") + 1)
+				Dim tmpPluginClassname As String = value.ClassName.Remove(0, value.ClassName.LastIndexOf(".") + 1)
 
 				'Create an instance of the plugin
 				Dim objPlugin As IPlugin = DirectCast(PluginServices.CreateInstance(value), IPlugin)

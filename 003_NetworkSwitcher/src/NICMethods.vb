@@ -167,8 +167,9 @@ Module NICMethods
                     Dim enabled As Object = objMO.InvokeMethod("EnableDHCP", New Object() {})
                     objMO.InvokeMethod("SetDNSServerSearchOrder", dns, Nothing)
                     ' Only the first configuration of the first matching adapter is changed,
-                    ' because the function returns from inside both loops.
-                    Return CBool(enabled)
+                    ' because the function returns from inside both loops. WMI answers 0 for
+                    ' success.
+                    Return CInt(enabled) = 0
                 Next
             Next
         Catch ex As Exception
@@ -176,7 +177,8 @@ Module NICMethods
                     "Enabling DHCP Error (WMI): " & vbCrLf & ex.Message, _
                     "Application Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return True
+        ' No matching adapter, or an error: DHCP was not enabled.
+        Return False
     End Function
 
     ''' <summary>
@@ -231,10 +233,13 @@ Module NICMethods
         Try
             ' Writing under HKLM needs an elevated process. If the key is missing, OpenSubKey
             ' returns Nothing and the first SetValue throws, which ends up in the message box.
+            ' Without a setting ID the path would name the Interfaces key itself, so that fails too.
+            Dim settingID As String = WMIGetNetworkAdapterSettingID(nicName)
+            If settingID Is Nothing Then Throw New ArgumentException("No network adapter is named " & nicName & ".")
             Dim regkey As RegistryKey = _
                 Registry.LocalMachine.OpenSubKey( _
                 "SYSTEM\CurrentControlSet\Services\Tcpip\Parameters\Interfaces\" _
-                & WMIGetNetworkAdapterSettingID(nicName), True)
+                & settingID, True)
             ' The static values are blanked as empty strings, while EnableDHCP is written as an
             ' Integer, which the registry stores as a DWORD.
             regkey.SetValue("IPAddress", "")

@@ -2,7 +2,7 @@ Imports NetworkSwitcher.Interfaces
 
 ''' <summary>
 ''' Example plugin: sets the current user's Internet proxy from the proxy settings that the host
-''' hands in. Its full name, ProxyPlugin.InternetProxy, has one dot, as ApplyProfile expects.
+''' hands in.
 ''' </summary>
 Public Class InternetProxy
     Implements IPlugin

@@ -1,3 +1,5 @@
+Imports Microsoft.Win32
+
 Public Class AdapterTests
 
     <Fact>
@@ -37,6 +39,18 @@ Public Class AdapterTests
                 Assert.NotNull(window.picDHCPN1.Image)
                 Assert.True(window.picDHCPN1.Visible)
             End Sub).RunMain()
+    End Sub
+
+    <Fact>
+    Public Sub ADhcpProfileForAnAdapterThatIsGoneReportsTheFailuresAndWritesNoRegistryValues()
+        Reset()
+        SaveKeys("profiles", "Gone", "NIC1Enable", "True", "NIC1Name", "Removed Connection", "NIC1DHCP", "True")
+        Dim script As New Script
+        script.On(Of FormProfilesManager)(Sub(window) Activate(window, "Gone")).RunMain()
+        Assert.Equal({"Toggle Network Adapter Error", "Enabling DHCP Error (Registry)"}, script.Messages.Select(Function(m) m.Split(":"c)(0)))
+        Using interfaces As RegistryKey = Registry.LocalMachine.OpenSubKey(InterfacesKey)
+            Assert.Empty(interfaces.GetValueNames())
+        End Using
     End Sub
 
     <Fact>

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Microsoft.Win32
 
 Public Class PluginTests
@@ -80,6 +81,55 @@ Public Class PluginTests
                 Assert.StartsWith("Sets the Internet proxy", window.lblPluginDescription.Text)
             End Sub).RunMain()
         Assert.Equal("UseProxySettings", ReadKey("profiles", "Proxy", "PluginMethods(0)"))
+    End Sub
+
+    <Fact>
+    Public Sub AnEditedProfileKeepsOnlyTheTickedPluginsThatHaveCheckedActions()
+        Reset()
+        SaveProfile("Proxy", False)
+        SaveKeys("profiles", "Proxy", "PluginsCount", "1", "PluginName(0)", "Internet Proxy", "PluginMethods(0)", "UseProxySettings")
+        Dim editProxy As Action(Of FormProfilesManager) =
+            Sub(window)
+                window.cbxProfiles.SelectedItem = "Proxy"
+                window.btnEdit.PerformClick()
+            End Sub
+        Dim script As New Script
+        script.On(Of FormProfilesManager)(editProxy) _
+            .On(Of FormNewProfile)(
+            Sub(dialog)
+                Assert.True(dialog.clbPluginsList.GetItemChecked(0))
+                dialog.clbPluginsList.SetItemChecked(0, False)
+                dialog.btnSaveProfle.PerformClick()
+            End Sub) _
+            .On(Of FormProfilesManager)(editProxy) _
+            .On(Of FormNewProfile)(
+            Sub(dialog)
+                dialog.clbPluginsList.SetItemChecked(0, True)
+                dialog.btnSaveProfle.PerformClick()
+            End Sub) _
+            .On(Of FormProfilesManager)(
+            Sub(window)
+                Activate(window, "Proxy")
+                Assert.Empty(window.lstAssignedPlugins.Items)
+            End Sub).RunMain()
+        Assert.Equal("0", ReadKey("profiles", "Proxy", "PluginsCount"))
+    End Sub
+
+    <Fact>
+    Public Sub APluginWhoseFullNameHasTwoNamespacesRunsItsAction()
+        Reset()
+        Dim copy As String = Path.Combine(Application.StartupPath, "plugins", "NetworkSwitcher.Tests.dll")
+        File.Copy(GetType(DeepPlugin).Assembly.Location, copy, True)
+        Try
+            SaveProfile("Deep", False)
+            SaveKeys("profiles", "Deep", "PluginsCount", "1", "PluginName(0)", "Deep Plugin", "PluginMethods(0)", "Run")
+            AppDomain.CurrentDomain.SetData("DeepPlugin.Run", False)
+            Dim script As New Script
+            script.On(Of FormProfilesManager)(Sub(window) Activate(window, "Deep")).RunMain()
+            Assert.True(CBool(AppDomain.CurrentDomain.GetData("DeepPlugin.Run")))
+        Finally
+            File.Delete(copy)
+        End Try
     End Sub
 
     <Fact>

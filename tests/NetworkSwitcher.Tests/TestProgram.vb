@@ -13,7 +13,7 @@ Friend Module TestProgram
 
     Friend Const Lan As String = "Local Area Connection"
     Friend Const Wlan As String = "Wireless Network Connection"
-    Private Const InterfacesKey As String = "SYSTEM\CurrentControlSet\Services\Tcpip\Parameters\Interfaces"
+    Friend Const InterfacesKey As String = "SYSTEM\CurrentControlSet\Services\Tcpip\Parameters\Interfaces"
 
     ''' <summary>
     ''' No profiles, the folder and verb settings unless told otherwise, both adapters enabled with
