@@ -294,9 +294,15 @@ Public Class FormNewProfile
                 ' static connection has its IP or mask at 0.0.0.0. Gateway and DNS may stay blank.
                 MessageBox.Show("The profile can't be saved, IP Address and/or Subnet Mask fields not filled.", "Can't save new profile!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Else
-                ' FormClosing clears profileName, so the save has to run before Close.
-                Call SaveNewProfile()
-                Me.Close()
+                ' FormClosing clears profileName, so the save has to run before Close. A save that
+                ' fails is reported and the dialog stays open.
+                Try
+                    Call SaveNewProfile()
+                    Me.Close()
+                Catch ex As Exception
+                    MessageBox.Show("Saving Profile Error: " & vbCrLf & ex.Message, _
+                        "Application Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
             End If
         Else
             MessageBox.Show("The profile can't be saved, check all the red exclamation points.", "Can't save new profile!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

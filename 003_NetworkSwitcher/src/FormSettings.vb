@@ -33,16 +33,23 @@ Public Class FormSettings
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim settingsXML As New XMLParser(Application.StartupPath, "settings", "Settings")
-        settingsXML.SaveSettingStr("Global", "WindowsStartup", chkWindowsStartup.Checked.ToString)
-        settingsXML.SaveSettingStr("Global", "StartHidden", chkStartHidden.Checked.ToString)
-        settingsXML.SaveSettingStr("Global", "ExitOnClosing", chkExitOnClosing.Checked.ToString)
-        settingsXML.SaveSettingStr("Global", "NICFolder", txtNicFolder.Text)
-        settingsXML.SaveSettingStr("Global", "EnableVerb", txtEnableVerb.Text)
-        settingsXML.SaveSettingStr("Global", "DisableVerb", txtDisableVerb.Text)
-        settingsXML.SaveSettingStr("Proxy", "DirectConnection", chkDirectConnection.Checked.ToString)
-        settingsXML.SaveSettingStr("Proxy", "Address", txtProxyAddress.Text)
-        settingsXML.SaveSettingInt("Proxy", "Port", CInt(nudProxyPort.Value))
-        settingsXML.SaveSettingStr("Proxy", "BypassLocal", chkBypassLocal.Checked.ToString)
+        Try
+            settingsXML.SaveSettingStr("Global", "WindowsStartup", chkWindowsStartup.Checked.ToString)
+            settingsXML.SaveSettingStr("Global", "StartHidden", chkStartHidden.Checked.ToString)
+            settingsXML.SaveSettingStr("Global", "ExitOnClosing", chkExitOnClosing.Checked.ToString)
+            settingsXML.SaveSettingStr("Global", "NICFolder", txtNicFolder.Text)
+            settingsXML.SaveSettingStr("Global", "EnableVerb", txtEnableVerb.Text)
+            settingsXML.SaveSettingStr("Global", "DisableVerb", txtDisableVerb.Text)
+            settingsXML.SaveSettingStr("Proxy", "DirectConnection", chkDirectConnection.Checked.ToString)
+            settingsXML.SaveSettingStr("Proxy", "Address", txtProxyAddress.Text)
+            settingsXML.SaveSettingInt("Proxy", "Port", CInt(nudProxyPort.Value))
+            settingsXML.SaveSettingStr("Proxy", "BypassLocal", chkBypassLocal.Checked.ToString)
+        Catch ex As Exception
+            ' The settings were not stored, so the dialog stays open.
+            MessageBox.Show("Saving Settings Error: " & vbCrLf & ex.Message, _
+                "Application Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
         LoadSettings()
 
         SetProxySettingsToInterface()

@@ -58,6 +58,23 @@ Public Class ScreensTests
     End Sub
 
     <Fact>
+    Public Sub ASettingsFileThatCannotBeReadIsReportedAndKept()
+        Reset(withSettings:=False)
+        Dim file As String = Path.Combine(Application.StartupPath, "settings.xml")
+        IO.File.WriteAllText(file, "<Settings><Section Name=""Global"">")
+        Dim script As New Script
+        script.OnManager(Sub(window) window.mnuSettings.PerformClick()) _
+            .On(Of FormSettings)(
+            Sub(dialog)
+                dialog.btnOK.PerformClick()
+                Assert.True(dialog.Visible)
+                dialog.btnCancel.PerformClick()
+            End Sub).RunMain()
+        Assert.Contains(script.Messages, Function(m) m.StartsWith("Saving Settings Error: " & vbCrLf & "Could not read"))
+        Assert.Equal("<Settings><Section Name=""Global"">", IO.File.ReadAllText(file))
+    End Sub
+
+    <Fact>
     Public Sub AddedProfilesAreSavedAndListedSortedAndEmptyOrExistingNamesAreRefused()
         Reset()
         Dim script As New Script
