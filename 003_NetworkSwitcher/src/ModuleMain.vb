@@ -147,14 +147,14 @@ Partial Module ModuleMain
 
         ' The single-instance check matches on the executable's file name without its extension,
         ' so a renamed copy of the program is not detected.
-        Dim mMName As String = Process.GetCurrentProcess().MainModule.ModuleName
-        Dim tmpProcess As String = Path.GetFileNameWithoutExtension(mMName)
+        Dim moduleName As String = Process.GetCurrentProcess().MainModule.ModuleName
+        Dim processName As String = Path.GetFileNameWithoutExtension(moduleName)
 
         'Enable visual theme
         Application.EnableVisualStyles()
 
         'Run one instance
-        Dim appIsRunning As Boolean = (Process.GetProcessesByName(tmpProcess).Length > 1)
+        Dim appIsRunning As Boolean = (Process.GetProcessesByName(processName).Length > 1)
         ' The returned processes include this one, so only a count above one means another copy is
         ' already running.
         If (appIsRunning = True) Then
@@ -373,8 +373,7 @@ Partial Module ModuleMain
         If ip = "0.0.0.0" Or ip = Nothing Then
 			Return Nothing
 		Else
-			Dim tmp1 As String = ip.Replace(".", " . ")
-			Return tmp1
+			Return ip.Replace(".", " . ")
         End If
 	End Function 'ParseIP4Label
 
@@ -465,9 +464,7 @@ Partial Module ModuleMain
                 If (NIC1.DHCP) Then
 
                     'Try to set NIC settings using WMI method
-                    Dim tmpWMI1 As Boolean = NICMethods.WMIEnableDHCP(NIC1.Name)
-
-                    If (tmpWMI1 = False) Then
+                    If (NICMethods.WMIEnableDHCP(NIC1.Name) = False) Then
                         'Set NIC settings using the registry
                         NICMethods.RegistryEnableDHCP(NIC1.Name)
                     End If
@@ -500,9 +497,7 @@ Partial Module ModuleMain
                 If (NIC2.DHCP) Then
 
                     'Try to set NIC settings using WMI method
-                    Dim tmpWMI1 As Boolean = NICMethods.WMIEnableDHCP(NIC2.Name)
-
-                    If (tmpWMI1 = False) Then
+                    If (NICMethods.WMIEnableDHCP(NIC2.Name) = False) Then
                         'Set NIC settings using the registry
                         NICMethods.RegistryEnableDHCP(NIC2.Name)
                     End If
@@ -545,25 +540,25 @@ Partial Module ModuleMain
 				For counterNicProfileAppliedPlugins = 0 To (NicProfileAppliedPluginsCount - 1)
 
 					'Load plugin name
-					Dim firstNicProfileAppliedPlugin As String = XML.GetSettingStr(profile, "PluginName(" & counterNicProfileAppliedPlugins & ")")
+					Dim appliedPluginName As String = XML.GetSettingStr(profile, "PluginName(" & counterNicProfileAppliedPlugins & ")")
 
 					'Check if plugin is assigned in settings
-					If (firstNicProfileAppliedPlugin = objPlugin.PluginName) Then
+					If (appliedPluginName = objPlugin.PluginName) Then
 
 						'Load plugin methods
-						Dim firstNicProfileAppliedPluginMethods As String = XML.GetSettingStr(profile, "PluginMethods(" & counterNicProfileAppliedPlugins & ")")
+						Dim appliedPluginMethods As String = XML.GetSettingStr(profile, "PluginMethods(" & counterNicProfileAppliedPlugins & ")")
 
 						'Extract each method
-						Dim arrayNicProfileAppliedPluginMethods() As String = firstNicProfileAppliedPluginMethods.Split(New Char() {";"c})
+						Dim arrayNicProfileAppliedPluginMethods() As String = appliedPluginMethods.Split(New Char() {";"c})
 						' Method names are stored separated by ";". "Test;Other" makes two calls,
 						' in that order.
-						Dim counterNicProfileAppliedPluginMethods As String
-						For Each counterNicProfileAppliedPluginMethods In arrayNicProfileAppliedPluginMethods
+						Dim appliedPluginMethod As String
+						For Each appliedPluginMethod In arrayNicProfileAppliedPluginMethods
 
 							'Invoke plugin method
-							CallPluginMethod(tmpPluginClassname & "." & counterNicProfileAppliedPluginMethods)
+							CallPluginMethod(tmpPluginClassname & "." & appliedPluginMethod)
 
-						Next counterNicProfileAppliedPluginMethods
+						Next appliedPluginMethod
 
 					End If
 
@@ -656,17 +651,17 @@ Partial Module ModuleMain
         ' missing from the plugins folder is not shown.
         If (NicProfileAppliedPlugins.Length > 0) Then
 
-            For Each counterNicProfileAppliedPlugins As String In NicProfileAppliedPlugins
+            For Each appliedPlugin As String In NicProfileAppliedPlugins
 
                 Dim tmpStructAvailablePlugins As StructAvailablePlugins
 
                 For Each tmpStructAvailablePlugins In Plugins
 
                     'Check if plugin is assigned in settings
-                    If (counterNicProfileAppliedPlugins = tmpStructAvailablePlugins.Name) Then
+                    If (appliedPlugin = tmpStructAvailablePlugins.Name) Then
 
                         'Add plugin
-                        frmMain.lstAssignedPlugins.Items.Add(counterNicProfileAppliedPlugins)
+                        frmMain.lstAssignedPlugins.Items.Add(appliedPlugin)
 
                         ' Stopping at the first match adds each assigned name at most once per
                         ' profile entry.
@@ -676,7 +671,7 @@ Partial Module ModuleMain
 
                 Next tmpStructAvailablePlugins
 
-            Next counterNicProfileAppliedPlugins
+            Next appliedPlugin
 
         End If
 
