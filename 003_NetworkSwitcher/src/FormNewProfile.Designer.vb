@@ -48,7 +48,7 @@ Partial Class FormNewProfile
         Me.chkDHCPN2 = New System.Windows.Forms.CheckBox
         Me.lblDNS2N2 = New System.Windows.Forms.Label
         Me.lblDNS1N2 = New System.Windows.Forms.Label
-        Me.lblWGateway = New System.Windows.Forms.Label
+        Me.lblGatewayN2 = New System.Windows.Forms.Label
         Me.lblSubnetN2 = New System.Windows.Forms.Label
         Me.lblIPN2 = New System.Windows.Forms.Label
         Me.lblNameN2 = New System.Windows.Forms.Label
@@ -285,7 +285,7 @@ Partial Class FormNewProfile
         Me.gbxEnableN2.Controls.Add(Me.chkDHCPN2)
         Me.gbxEnableN2.Controls.Add(Me.lblDNS2N2)
         Me.gbxEnableN2.Controls.Add(Me.lblDNS1N2)
-        Me.gbxEnableN2.Controls.Add(Me.lblWGateway)
+        Me.gbxEnableN2.Controls.Add(Me.lblGatewayN2)
         Me.gbxEnableN2.Controls.Add(Me.lblSubnetN2)
         Me.gbxEnableN2.Controls.Add(Me.lblIPN2)
         Me.gbxEnableN2.Enabled = False
@@ -378,14 +378,14 @@ Partial Class FormNewProfile
         Me.lblDNS1N2.TabIndex = 6
         Me.lblDNS1N2.Text = "Preferred DNS Server:"
         '
-        'lblWGateway
+        'lblGatewayN2
         '
-        Me.lblWGateway.AutoSize = True
-        Me.lblWGateway.Location = New System.Drawing.Point(10, 100)
-        Me.lblWGateway.Name = "lblWGateway"
-        Me.lblWGateway.Size = New System.Drawing.Size(89, 13)
-        Me.lblWGateway.TabIndex = 4
-        Me.lblWGateway.Text = "Default Gateway:"
+        Me.lblGatewayN2.AutoSize = True
+        Me.lblGatewayN2.Location = New System.Drawing.Point(10, 100)
+        Me.lblGatewayN2.Name = "lblGatewayN2"
+        Me.lblGatewayN2.Size = New System.Drawing.Size(89, 13)
+        Me.lblGatewayN2.TabIndex = 4
+        Me.lblGatewayN2.Text = "Default Gateway:"
         '
         'lblSubnetN2
         '
@@ -561,7 +561,7 @@ Partial Class FormNewProfile
     Friend WithEvents chkDHCPN2 As System.Windows.Forms.CheckBox
     Friend WithEvents lblDNS2N2 As System.Windows.Forms.Label
     Friend WithEvents lblDNS1N2 As System.Windows.Forms.Label
-    Friend WithEvents lblWGateway As System.Windows.Forms.Label
+    Friend WithEvents lblGatewayN2 As System.Windows.Forms.Label
     Friend WithEvents lblSubnetN2 As System.Windows.Forms.Label
     Friend WithEvents lblIPN2 As System.Windows.Forms.Label
     Friend WithEvents lblNameN2 As System.Windows.Forms.Label

@@ -66,7 +66,7 @@ Public Class FormNewProfile
                 If chkDHCPN2.Checked Then
                     lblIPN2.Enabled = False
                     lblSubnetN2.Enabled = False
-                    lblWGateway.Enabled = False
+                    lblGatewayN2.Enabled = False
                     lblDNS1N2.Enabled = False
                     lblDNS2N2.Enabled = False
                     txtIPN2.Enabled = False
@@ -77,7 +77,7 @@ Public Class FormNewProfile
                 Else
                     lblIPN2.Enabled = True
                     lblSubnetN2.Enabled = True
-                    lblWGateway.Enabled = True
+                    lblGatewayN2.Enabled = True
                     lblDNS1N2.Enabled = True
                     lblDNS2N2.Enabled = True
                     txtIPN2.Enabled = True
@@ -119,8 +119,7 @@ Public Class FormNewProfile
             End If
             ' Static values are written only for an enabled connection without DHCP; every other
             ' case writes all five keys as Nothing, so each save writes the same set of NIC keys.
-            If (chkEnableN1.Checked = True And chkDHCPN1.Checked = False) And _
-              (chkDHCPN1.Checked = False) Then
+            If chkEnableN1.Checked = True And chkDHCPN1.Checked = False Then
                 XML.SaveSettingStr(profileName, "NIC1IP", txtIPN1.ToString)
                 XML.SaveSettingStr(profileName, "NIC1Subnet", txtSubnetN1.ToString)
                 XML.SaveSettingStr(profileName, "NIC1Gateway", Gateway)
@@ -157,8 +156,7 @@ Public Class FormNewProfile
                 DNS1 = DNS2
                 DNS2 = Temp
             End If
-            If (chkEnableN2.Checked = True And chkDHCPN2.Checked = False) And _
-             (chkDHCPN2.Checked = False) Then
+            If chkEnableN2.Checked = True And chkDHCPN2.Checked = False Then
                 XML.SaveSettingStr(profileName, "NIC2IP", txtIPN2.ToString)
                 XML.SaveSettingStr(profileName, "NIC2Subnet", txtSubnetN2.ToString)
                 XML.SaveSettingStr(profileName, "NIC2Gateway", Gateway)
@@ -253,20 +251,20 @@ Public Class FormNewProfile
 
 #Region "UI"
 
-    Private Sub chkLDHCP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDHCPN1.CheckedChanged
+    Private Sub chkDHCPN1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDHCPN1.CheckedChanged
         Call ChangeDHCPFields(1)
     End Sub
-    Private Sub chkWDHCP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDHCPN2.CheckedChanged
+    Private Sub chkDHCPN2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDHCPN2.CheckedChanged
         Call ChangeDHCPFields(2)
     End Sub
-    Private Sub chkLEnable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEnableN1.CheckedChanged
+    Private Sub chkEnableN1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEnableN1.CheckedChanged
         If chkEnableN1.Checked = True Then
             gbxEnableN1.Enabled = True
         Else
             gbxEnableN1.Enabled = False
         End If
     End Sub
-    Private Sub chkWEnable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEnableN2.CheckedChanged
+    Private Sub chkEnableN2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEnableN2.CheckedChanged
         If chkEnableN2.Checked = True Then
             gbxEnableN2.Enabled = True
         Else
@@ -503,7 +501,7 @@ Public Class FormNewProfile
             ' from cbxNIC2 before NIC2 is restored.
             Dim ProfileConnectionSettings As StructConnSettings = GetStructConnSettings(XML, profileName, "NIC1")
             Dim ProfileConnectionSettings2 As StructConnSettings = GetStructConnSettings(XML, profileName, "NIC2")
-            Dim ProfMethodsCheckS As ArrayList = SetPluginsMethodsCheckState(profileName)
+            Dim ProfilePlugins As ArrayList = SetPluginsMethodsCheckState(profileName)
             'Check if entry is not empty
             If ProfileConnectionSettings.Name <> Nothing Then
                 'Set the selected item on the combobox with the stored NIC/WIFI selection
@@ -560,9 +558,9 @@ Public Class FormNewProfile
                 End If
                 ' Plugins are matched by name. SetItemCheckState does not change the selection, so
                 ' the action box stays disabled until a plugin is selected.
-                If ProfMethodsCheckS.Count > 0 Then
+                If ProfilePlugins.Count > 0 Then
                     For s = 0 To clbPluginsList.Items.Count - 1
-                        For Each ProfPlugin As String In ProfMethodsCheckS
+                        For Each ProfPlugin As String In ProfilePlugins
                             If clbPluginsList.Items(s) = ProfPlugin Then
                                 clbPluginsList.SetItemCheckState(s, CheckState.Checked)
                                 Exit For
