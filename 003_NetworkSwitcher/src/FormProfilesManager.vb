@@ -19,7 +19,7 @@ Public Class FormProfilesManager
         ' Profiles cannot be added until all three settings are present. Otherwise the settings
         ' dialog is shown instead.
         If ((Settings.NicFolder Is Nothing) Or (Settings.EnableVerb Is Nothing) Or (Settings.DisableVerb Is Nothing)) Then
-            MessageBox.Show("No profile can be added before configuring some important settings." + Chr(13) + Chr(10) + _
+            MessageBox.Show("No profile can be added before configuring some important settings." + vbCrLf + _
                              "Settings dialog will now be displayed...", "Invalid Settings!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             If frmSettings.Visible = True Then
@@ -148,7 +148,7 @@ Public Class FormProfilesManager
 
     Private Sub btnActivateProfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnActivateProfile.Click
         If ((Settings.NicFolder Is Nothing) Or (Settings.EnableVerb Is Nothing) Or (Settings.DisableVerb Is Nothing)) Then
-            MessageBox.Show("No profile can be applied before configuring some important settings." + Chr(13) + Chr(10) + _
+            MessageBox.Show("No profile can be applied before configuring some important settings." + vbCrLf + _
                                  "Settings dialog will now be displayed...", "Invalid Settings!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             If frmSettings.Visible = True Then
@@ -221,7 +221,7 @@ Public Class FormProfilesManager
         ' Show the form if hidden, hide it otherwise
         If Me.Visible = False Then
             If ((Settings.NicFolder Is Nothing) Or (Settings.EnableVerb Is Nothing) Or (Settings.DisableVerb Is Nothing)) Then
-                MessageBox.Show("Before start using Network Switcher, you must configure some important settings." + Chr(13) + Chr(10) + _
+                MessageBox.Show("Before start using Network Switcher, you must configure some important settings." + vbCrLf + _
                                 "Settings dialog will now be displayed...", "Invalid Settings!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 If frmSettings.Visible = True Then
