@@ -19,7 +19,7 @@ Module NICMethods
         Try
             Dim shellApplication As Shell32.Shell = New Shell32.ShellClass
             Dim networkConnections As Shell32.Folder = _
-                CType(shellApplication.NameSpace(3), Shell32.Folder)
+                shellApplication.NameSpace(3)
             Dim networkconnectionsitems As Shell32.FolderItems = _
                 networkConnections.Items
             For Each nFolderItem As Shell32.FolderItem In networkconnectionsitems
