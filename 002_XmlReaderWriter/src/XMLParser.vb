@@ -344,9 +344,7 @@ Public Class XMLParser
     Public Sub SaveSettingInt(ByVal SectionName As String, ByVal KeyName As String, ByVal Setting As Integer)
         ' An Integer converts to plain digits with an optional leading minus, for example -42 to
         ' "-42", which CInt reads back unchanged.
-        Dim s As String = CStr(Setting)
-
-        _SaveSetting(SectionName, KeyName, s)
+        _SaveSetting(SectionName, KeyName, CStr(Setting))
     End Sub
 
 #End Region
@@ -545,14 +543,8 @@ Public Class XMLParser
             nodeKey.Attributes("Value").Value = Setting
         End If
 
-        ' -- Try to save XML
-        Try
-            ' -- Save XML file
-            m_xmlDocument.Save(XMLFileName)
-        Catch ex As Exception
-            ' -- A failed save goes to the caller, whose setting was not stored
-            Throw
-        End Try
+        ' -- Save XML file; a failed save goes to the caller, whose setting was not stored
+        m_xmlDocument.Save(XMLFileName)
 
         ' -- Clean up
         nodeKey = Nothing
